@@ -325,6 +325,8 @@ Partial Public Class Haupt
 #End Region
 
     Private Sub VScrollBar1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VScrollBar1.ValueChanged
+        ' Mono raises ValueChanged already in InitializeComponent, before Haupt_Load made the rows.
+        If LED(1) Is Nothing Then Exit Sub
         uc_anzeigen()
     End Sub
 

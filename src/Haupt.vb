@@ -7,6 +7,7 @@ Partial Public Class Haupt
     ''' directly.
     ''' </summary>
     Public DatenAnzeigen As New IFDatenVerarbeiten(AddressOf Anzeigen)  'für asynch. Text anzeigen
+    Public Delegate Sub IFDatenVerarbeiten()
     Private IFDATEN As String   'empfangene Daten
     Private comport As String   'letzter genutzter Comauschluss
     Private ArbeitsVerzeichnis As String    'derzeitiges Arbeitsverzeichnis
@@ -53,6 +54,7 @@ Partial Public Class Haupt
     Private Kopie3 As Integer
     Private debugg As Boolean
     Private StartZeit As DateTime
+    Private b As Integer    'Bildzähler der Übertragungsanimation
 
     Private components As System.ComponentModel.IContainer
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

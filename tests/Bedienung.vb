@@ -1,0 +1,80 @@
+''' <summary>
+''' Base of every test: it opens the program's main window on the test's own thread, as
+''' My.Application does, and answers the program's message boxes and file dialogs as a user would.
+''' A timer on that thread clicks them, so it works inside their modal loops too.
+''' </summary>
+Public MustInherit Class Bedienung
+    Implements IDisposable
+
+    ''' <summary>The text of every message box shown, in order.</summary>
+    Protected ReadOnly Meldungen As New List(Of String)
+    ''' <summary>How to answer the next message boxes: True = OK, False = Abbrechen; when empty, OK.</summary>
+    Protected ReadOnly Antworten As New Queue(Of Boolean)
+    ''' <summary>The file names to enter in the next file dialogs.</summary>
+    Protected ReadOnly Dateien As New Queue(Of String)
+    Private WithEvents Waechter As New Timer With {.Interval = 50}
+
+    Protected Function Starten(Optional ByVal gespeicherterPort As String = "", Optional ByVal ordner As String = "") As Haupt
+        Global.Lichtcomputer.My.Settings.comportnr = gespeicherterPort
+        Global.Lichtcomputer.My.Settings.ArbeitsVerzeichnis = ordner
+        Waechter.Start()
+        Dim f = Global.Lichtcomputer.My.MyProject.Forms.Haupt
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Runs the message loop until the condition holds; fails after the time given.</summary>
+    Protected Sub Warten(ByVal bis As Func(Of Boolean), Optional ByVal ms As Integer = 5000)
+        Dim start = Date.Now
+        Do Until bis() OrElse Date.Now.Subtract(start).TotalMilliseconds > ms
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
+        Assert.True(bis(), "Bedingung nicht erreicht")
+    End Sub
+
+    Protected Sub Pause(ByVal ms As Integer)
+        Dim start = Date.Now
+        Warten(Function() Date.Now.Subtract(start).TotalMilliseconds >= ms, ms + 1000)
+    End Sub
+
+    ''' <summary>A click on a lamp or button of a row, as the mouse gives it.</summary>
+    Protected Shared Sub Klicken(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    Protected Shared Function Feld(ByVal f As Object, ByVal name As String) As Object
+        Return f.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    Private Sub Waechter_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Waechter.Tick
+        For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+            Waechter.Stop()
+            If dialog.GetType().Name = "MessageBoxForm" Then
+                Meldungen.Add(CStr(Feld(dialog, "msgbox_text")))
+                Dim ok = Antworten.Count = 0 OrElse Antworten.Dequeue()
+                CType(If(ok, dialog.AcceptButton, dialog.CancelButton), Button).PerformClick()
+            ElseIf Dateien.Count > 0 Then
+                Dim name = AlleSteuerelemente(dialog).OfType(Of ComboBox)().First()
+                name.Text = Dateien.Dequeue()
+                CType(dialog.AcceptButton, Button).PerformClick()
+            End If
+            Waechter.Start()
+        Next
+    End Sub
+
+    Protected Shared Function AlleSteuerelemente(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(k) {k}.Concat(AlleSteuerelemente(k)))
+    End Function
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Waechter.Stop()
+        Waechter.Dispose()
+        Global.Lichtcomputer.My.MyProject.Forms.FRM_Test = Nothing
+        Global.Lichtcomputer.My.MyProject.Forms.Frm_Simulation = Nothing
+        Global.Lichtcomputer.My.MyProject.Forms.Infobox = Nothing
+        Global.Lichtcomputer.My.MyProject.Forms.Haupt = Nothing
+        Application.DoEvents()
+    End Sub
+End Class
