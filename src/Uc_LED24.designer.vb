@@ -380,7 +380,7 @@ Partial Class UC_LED24
         'UC_LED24
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(Me.LB_Wert3)
         Me.Controls.Add(Me.LB_Wert2)
         Me.Controls.Add(Me.BT_Einfügen)

@@ -182,7 +182,7 @@ Partial Class UC_LED8
         'UC_LED8
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(Me.LB_Wert)
         Me.Controls.Add(Me.BT_Einfügen)
         Me.Controls.Add(Me.BT_Kopie)
