@@ -30,6 +30,7 @@ Module Geraet
             Sub()
                 Do
                     Using socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & portname & ",rawer,echo=0,wait-slave TCP:127.0.0.1:" & tcpPort) With {.UseShellExecute = False})
+                        Console.Error.WriteLine("Port bereit")
                         socat.WaitForExit()
                     End Using
                 Loop
@@ -105,8 +106,10 @@ Module Geraet
                     antwort.Add("Fertig")
                 Case "Modus"
                     Modus = wert
-                    ' Jumper (0) and PC (2) take effect with the restart that follows.
+                    ' Jumper (0) and PC (2) take effect with the restart that follows the program's
+                    ' reset through RTS/DTR, which a pseudo-terminal does not carry.
                     If Modus <> 1 Then
+                        Threading.Thread.Sleep(300)
                         antwort.AddRange(Begruessung())
                         antwort.Add("Modus:" & Modus)
                         antwort.Add("Ende")

@@ -107,7 +107,7 @@ Namespace Global.System.IO.Ports
             Dim puffer(1023) As Byte
             Do While Sitzung Is meineSitzung
                 Dim n = DateiLesen(fd, puffer, New IntPtr(puffer.Length)).ToInt32()
-                If n > 0 Then
+                If n > 0 AndAlso Sitzung Is meineSitzung Then
                     SyncLock Empfangen
                         Empfangen.Append(System.Text.Encoding.ASCII.GetString(puffer, 0, n))
                     End SyncLock

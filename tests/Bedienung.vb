@@ -10,18 +10,20 @@ Public MustInherit Class Bedienung
     Protected ReadOnly Meldungen As New List(Of String)
     ''' <summary>How to answer the next message boxes: True = OK, False = Abbrechen; when empty, OK.</summary>
     Protected ReadOnly Antworten As New Queue(Of Boolean)
-    ''' <summary>The file names to enter in the next file dialogs.</summary>
-    Protected ReadOnly Dateien As New Queue(Of String)
+    ''' <summary>What to do in the next modal windows that are not message boxes.</summary>
+    Protected ReadOnly Dialoge As New Queue(Of Action(Of Form))
     Private WithEvents Waechter As New Timer With {.Interval = 50}
+    Private ReadOnly Gesehen As New HashSet(Of Form)
+    Private Fenster As Haupt
 
     Protected Function Starten(Optional ByVal gespeicherterPort As String = "", Optional ByVal ordner As String = "") As Haupt
         Global.Lichtcomputer.My.Settings.comportnr = gespeicherterPort
         Global.Lichtcomputer.My.Settings.ArbeitsVerzeichnis = ordner
         Waechter.Start()
-        Dim f = Global.Lichtcomputer.My.MyProject.Forms.Haupt
-        f.Show()
+        Fenster = Global.Lichtcomputer.My.MyProject.Forms.Haupt
+        Fenster.Show()
         Application.DoEvents()
-        Return f
+        Return Fenster
     End Function
 
     ''' <summary>Runs the message loop until the condition holds; fails after the time given.</summary>
@@ -55,13 +57,21 @@ Public MustInherit Class Bedienung
                 Meldungen.Add(CStr(Feld(dialog, "msgbox_text")))
                 Dim ok = Antworten.Count = 0 OrElse Antworten.Dequeue()
                 CType(If(ok, dialog.AcceptButton, dialog.CancelButton), Button).PerformClick()
-            ElseIf Dateien.Count > 0 Then
-                Dim name = AlleSteuerelemente(dialog).OfType(Of ComboBox)().First()
-                name.Text = Dateien.Dequeue()
-                CType(dialog.AcceptButton, Button).PerformClick()
+            ElseIf Not Gesehen.Contains(dialog) Then
+                Gesehen.Add(dialog)   ' acted on at the next tick, once its Load is over
+            ElseIf Dialoge.Count > 0 Then
+                Dialoge.Dequeue()(dialog)
             End If
             Waechter.Start()
         Next
+    End Sub
+
+    ''' <summary>Types the file name into the next file dialog and confirms it.</summary>
+    Protected Sub DateiWaehlen(ByVal pfad As String)
+        Dialoge.Enqueue(Sub(dialog)
+                            AlleSteuerelemente(dialog).OfType(Of ComboBox)().First().Text = pfad
+                            CType(dialog.AcceptButton, Button).PerformClick()
+                        End Sub)
     End Sub
 
     Protected Shared Function AlleSteuerelemente(ByVal c As Control) As IEnumerable(Of Control)
@@ -69,6 +79,11 @@ Public MustInherit Class Bedienung
     End Function
 
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        ' Lines still on their way from the port are shown before the window goes.
+        If Fenster IsNot Nothing AndAlso Not Fenster.IsDisposed Then
+            Fenster.SerialPort1.Close()
+            Pause(100)
+        End If
         Waechter.Stop()
         Waechter.Dispose()
         Global.Lichtcomputer.My.MyProject.Forms.FRM_Test = Nothing

@@ -10,7 +10,8 @@ Public Class Geraet
     Private ReadOnly Zeilen As New List(Of String)
 
     Public Sub New()
-        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Geraet.exe") & """ " & Port) With {
+        ' setsid gives the stand-in and its socat a process group of their own, to be ended together.
+        Dim info As New ProcessStartInfo("setsid", "mono """ & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Geraet.exe") & """ " & Port) With {
             .UseShellExecute = False, .RedirectStandardError = True}
         Prozess = Process.Start(info)
         AddHandler Prozess.ErrorDataReceived, Sub(s, e)
@@ -19,9 +20,22 @@ Public Class Geraet
                                                   End SyncLock
                                               End Sub
         Prozess.BeginErrorReadLine()
+        Bereit()
+    End Sub
+
+    ''' <summary>
+    ''' Waits until no opening of the port is going on and socat serves the port anew, so that the
+    ''' next opening is a power-on of its own.
+    ''' </summary>
+    Public Sub Bereit()
         Dim start = Date.Now
-        Do Until File.Exists(Port) OrElse Date.Now.Subtract(start).TotalSeconds > 10
-            Threading.Thread.Sleep(20)
+        Do
+            Dim p = Protokoll()
+            Dim aus = p.Where(Function(z) z = "Ausschalten").Count()
+            If p.Where(Function(z) z = "Einschalten").Count() = aus AndAlso p.Where(Function(z) z = "Port bereit").Count() = aus + 1 AndAlso File.Exists(Port) Then Exit Do
+            Assert.True(Date.Now.Subtract(start).TotalSeconds < 10, "Der Port des Stand-ins wird nicht bereit")
+            Threading.Thread.Sleep(10)
+            Application.DoEvents()
         Loop
     End Sub
 
@@ -39,13 +53,8 @@ Public Class Geraet
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' socat, started by the stand-in, removes the port link when it is stopped.
-        Process.Start("pkill", "-P " & Prozess.Id).WaitForExit()
-        Prozess.Kill()
+        Process.Start("kill", "-KILL -- -" & Prozess.Id).WaitForExit()
         Prozess.WaitForExit()
-        Dim start = Date.Now
-        Do While File.Exists(Port) AndAlso Date.Now.Subtract(start).TotalSeconds < 5
-            Threading.Thread.Sleep(20)
-        Loop
+        File.Delete(Port)
     End Sub
 End Class
