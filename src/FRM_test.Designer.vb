@@ -180,7 +180,7 @@ Partial Class FRM_Test
         'FRM_Test
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(632, 78)
         Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.Label5)

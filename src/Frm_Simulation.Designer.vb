@@ -52,7 +52,7 @@ Partial Class Frm_Simulation
         'Frm_Simulation
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(506, 76)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.UC_LED1)

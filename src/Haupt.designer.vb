@@ -346,7 +346,7 @@ Partial Class Haupt
         Me.CB_Timer0.Visible = False
         'Haupt
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(519, 559)
         Me.Controls.Add(Me.CB_Timer0)
         Me.Controls.Add(Me.BT_Werkseinstellung)
