@@ -29,6 +29,8 @@ Module Geraet
         Dim verbinder As New Threading.Thread(
             Sub()
                 Do
+                    ' A link left by the last socat or an earlier run goes first; a real device file stays.
+                    If IO.File.Exists(portname) AndAlso (IO.File.GetAttributes(portname) And IO.FileAttributes.ReparsePoint) <> 0 Then IO.File.Delete(portname)
                     Using socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & portname & ",rawer,echo=0,wait-slave TCP:127.0.0.1:" & tcpPort) With {.UseShellExecute = False})
                         Console.Error.WriteLine("Port bereit")
                         socat.WaitForExit()

@@ -26,6 +26,16 @@ Public MustInherit Class Bedienung
         Return Fenster
     End Function
 
+    ''' <summary>Closes the main window and opens it anew, with the settings as they are.</summary>
+    Protected Function Neustart() As Haupt
+        Fenster.Close()
+        Application.DoEvents()
+        Fenster = Global.Lichtcomputer.My.MyProject.Forms.Haupt
+        Fenster.Show()
+        Application.DoEvents()
+        Return Fenster
+    End Function
+
     ''' <summary>Runs the message loop until the condition holds; fails after the time given.</summary>
     Protected Sub Warten(ByVal bis As Func(Of Boolean), Optional ByVal ms As Integer = 5000)
         Dim start = Date.Now
@@ -69,7 +79,7 @@ Public MustInherit Class Bedienung
     ''' <summary>Types the file name into the next file dialog and confirms it.</summary>
     Protected Sub DateiWaehlen(ByVal pfad As String)
         Dialoge.Enqueue(Sub(dialog)
-                            AlleSteuerelemente(dialog).OfType(Of ComboBox)().First().Text = pfad
+                            AlleSteuerelemente(dialog).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = pfad
                             CType(dialog.AcceptButton, Button).PerformClick()
                         End Sub)
     End Sub
