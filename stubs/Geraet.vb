@@ -25,13 +25,14 @@ Module Geraet
         zuhoerer.Start()
         Dim tcpPort = CType(zuhoerer.LocalEndpoint, IPEndPoint).Port
 
-        ' socat ends with each closing of the port, so it is started anew for the next power-on.
+        ' socat ends with each closing of the port, so it is started anew for the next power-on. It
+        ' looks for the opening every 20 ms: the program waits only a second for the greeting.
         Dim verbinder As New Threading.Thread(
             Sub()
                 Do
                     ' A link left by the last socat or an earlier run goes first; a real device file stays.
                     If IO.File.Exists(portname) AndAlso (IO.File.GetAttributes(portname) And IO.FileAttributes.ReparsePoint) <> 0 Then IO.File.Delete(portname)
-                    Using socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & portname & ",rawer,echo=0,wait-slave TCP:127.0.0.1:" & tcpPort) With {.UseShellExecute = False})
+                    Using socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & portname & ",rawer,echo=0,wait-slave,pty-interval=0.02 TCP:127.0.0.1:" & tcpPort) With {.UseShellExecute = False})
                         Console.Error.WriteLine("Port bereit")
                         socat.WaitForExit()
                     End Using

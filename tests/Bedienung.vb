@@ -43,7 +43,7 @@ Public MustInherit Class Bedienung
             Application.DoEvents()
             Threading.Thread.Sleep(5)
         Loop
-        Assert.True(bis(), "Bedingung nicht erreicht")
+        Assert.True(bis(), "Bedingung nicht erreicht; Meldungen: " & String.Join(" | ", Meldungen))
     End Sub
 
     Protected Sub Pause(ByVal ms As Integer)

@@ -10,8 +10,8 @@ Public Class Geraet
     Private ReadOnly Zeilen As New List(Of String)
 
     Public Sub New()
-        ' setsid gives the stand-in and its socat a process group of their own, to be ended together.
-        Dim info As New ProcessStartInfo("setsid", "mono """ & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Geraet.exe") & """ " & Port) With {
+        Beenden()   ' one left over from an earlier test would answer on the same port
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Geraet.exe") & """ " & Port) With {
             .UseShellExecute = False, .RedirectStandardError = True}
         Prozess = Process.Start(info)
         AddHandler Prozess.ErrorDataReceived, Sub(s, e)
@@ -52,9 +52,15 @@ Public Class Geraet
         End SyncLock
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Process.Start("kill", "-KILL -- -" & Prozess.Id).WaitForExit()
-        Prozess.WaitForExit()
+    ''' <summary>Ends every stand-in on this port with its socat, and the port link.</summary>
+    Private Shared Sub Beenden()
+        Process.Start("pkill", "-KILL -f ""Geraet.exe " & Port & """").WaitForExit()
+        Process.Start("pkill", "-KILL -f ""link=" & Port & ",""").WaitForExit()
         File.Delete(Port)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Beenden()
+        Prozess.WaitForExit()
     End Sub
 End Class
