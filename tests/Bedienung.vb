@@ -20,20 +20,39 @@ Public MustInherit Class Bedienung
         Global.Lichtcomputer.My.Settings.comportnr = gespeicherterPort
         Global.Lichtcomputer.My.Settings.ArbeitsVerzeichnis = ordner
         Waechter.Start()
-        Fenster = Global.Lichtcomputer.My.MyProject.Forms.Haupt
-        Fenster.Show()
-        Application.DoEvents()
-        Return Fenster
+        Return Oeffnen()
     End Function
 
     ''' <summary>Closes the main window and opens it anew, with the settings as they are.</summary>
     Protected Function Neustart() As Haupt
         Fenster.Close()
         Application.DoEvents()
+        Return Oeffnen()
+    End Function
+
+    Private Function Oeffnen() As Haupt
         Fenster = Global.Lichtcomputer.My.MyProject.Forms.Haupt
         Fenster.Show()
         Application.DoEvents()
         Return Fenster
+    End Function
+
+    ''' <summary>Starts the program and chooses "Demo" and "Öffnen"; the demo notice is answered.</summary>
+    Protected Function Demo(Optional ByVal ordner As String = "") As Haupt
+        Dim f = Starten(ordner:=ordner)
+        f.CBComPort.SelectedItem = "Demo"
+        f.BT_Port.PerformClick()
+        Meldungen.Clear()
+        Return f
+    End Function
+
+    ''' <summary>The lamps as a string: "1" yellow (on), "0" dark gray (off), "?" any other colour.</summary>
+    Protected Shared Function Lampen(ByVal ParamArray pb As PictureBox()) As String
+        Return String.Concat(pb.Select(Function(p) If(p.BackColor = Color.Yellow, "1", If(p.BackColor = Color.DarkGray, "0", "?"))))
+    End Function
+
+    Protected Shared Function Lampen(ByVal z As UC_LED8) As String
+        Return Lampen(z.PB1, z.PB2, z.PB3, z.PB4, z.PB5, z.PB6, z.PB7, z.PB8)
     End Function
 
     ''' <summary>Runs the message loop until the condition holds; fails after the time given.</summary>

@@ -13,24 +13,12 @@ Public Class Ohnegeraet
         Directory.Delete(Ordner, True)
     End Sub
 
-    Private Function Demo() As Haupt
-        Dim f = Starten(ordner:=Ordner)
-        f.CBComPort.SelectedItem = "Demo"
-        f.BT_Port.PerformClick()
-        Meldungen.Clear()
-        Return f
-    End Function
-
     Private Shared Function Zeile(ByVal f As Haupt, ByVal nr As Integer) As UC_LED8
         Return f.Controls.OfType(Of UC_LED8)().First(Function(z) z.LB_Nr.Text = CStr(nr))
     End Function
 
     Private Shared Function Zeile24(ByVal f As Haupt, ByVal nr As Integer) As UC_LED24
         Return f.Controls.OfType(Of UC_LED24)().First(Function(z) z.LB_Nr.Text = CStr(nr))
-    End Function
-
-    Private Shared Function Lampen(ByVal z As UC_LED8) As String
-        Return String.Concat({z.PB1, z.PB2, z.PB3, z.PB4, z.PB5, z.PB6, z.PB7, z.PB8}.Select(Function(p) If(p.BackColor = Color.Yellow, "1", "0")))
     End Function
 
     Private Function Lesen(ByVal f As Haupt, ByVal name As String, ByVal ParamArray zeilen As String()) As String
@@ -43,7 +31,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Anschluss_K3_und_K4_zeigen_ihre_Listen_und_Zeilen()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         f.RB_K3.Checked = True
         Assert.Equal({"Leuchtstoffröhren", "Wohnhaus/programmierbar"}, f.CB_Modus.Items.Cast(Of String)())
         Assert.Equal(1, f.CB_Modus.SelectedIndex)
@@ -58,7 +46,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Achter_Zeile_Lampe_alle_an_alle_aus_kopieren_einfuegen()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         Dim z1 = Zeile(f, 1)
         Klicken(z1.PB2)
         Assert.Equal(&H83, f.K2_wert(1))
@@ -79,7 +67,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Vierundzwanziger_Zeile_Lampen_gehoeren_zu_K2_K3_K4()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         f.CB_Synchron.Checked = True
         Dim z1 = Zeile24(f, 1)
         Klicken(z1.PB9)
@@ -98,7 +86,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Blaettern_zeigt_16_Zeilen_ab_dem_Wert_der_Bildlaufleiste()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         f.VScrollBar1.Value = 113
         Dim sichtbar = f.Controls.OfType(Of UC_LED8)().Where(Function(z) z.Visible).OrderBy(Function(z) z.Top).ToList()
         Assert.Equal(16, sichtbar.Count)
@@ -109,7 +97,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Speichern_als_led8_und_led24()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         Dim led8 = Path.Combine(Ordner, "tabelle.led8")
         DateiWaehlen(led8)
         f.BT_PC_save.PerformClick()
@@ -127,7 +115,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Lesen_einer_led8_Datei_mit_Kopfzeilen()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         Assert.Equal("Datei gut.led8 erfolgreich eingelesen", Lesen(f, "gut.led8", "Schritte:33", "Intervall:5", "1:7", "2:255"))
         Assert.Equal({7, 255}, {f.K2_wert(1), f.K2_wert(2)})
         Assert.Equal("32", f.CB_Max_Schritte.SelectedItem)
@@ -137,7 +125,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Lesen_prueft_Endung_Modus_Schrittnummer_und_Felderzahl()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         Assert.Equal("Die angegebene Datei kann nicht verwendet werden", Lesen(f, "tabelle.ledx", "1:1"))
         Assert.Equal("Im nicht-synchronen Modus können nur Dateien mit der Endung 'led8' eingelesen werden", Lesen(f, "t.led24", "1:1:1:1"))
         Assert.Equal("Datei zu_weit.led8 fehlerhaft eingelesen", Lesen(f, "zu_weit.led8", "1:3", "129:5", "2:4"))
@@ -154,14 +142,14 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Simulation_spielt_die_Schritte_ab()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         f.CB_Zaehler_max.SelectedIndex = 0   ' 131 ms a step
         Dim gesehen As New List(Of String)
         Dialoge.Enqueue(Sub(dialog)
                             Dim sim = CType(dialog, Frm_Simulation)
                             Warten(Function() sim.UC_LED1.LB_Nr.Text = "17")   ' K2 step 17 is 14
                             gesehen.Add(sim.Text)
-                            gesehen.Add(String.Concat({sim.UC_LED1.PB1, sim.UC_LED1.PB2, sim.UC_LED1.PB3, sim.UC_LED1.PB4}.Select(Function(p) If(p.BackColor = Color.Yellow, "1", "0"))))
+                            gesehen.Add(Lampen(sim.UC_LED1.PB1, sim.UC_LED1.PB2, sim.UC_LED1.PB3, sim.UC_LED1.PB4))
                             sim.Close()
                         End Sub)
         f.BT_Sim.PerformClick()
@@ -170,7 +158,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Infobox_zeigt_Name_und_Version()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         Dim text As String = Nothing
         Dialoge.Enqueue(Sub(dialog)
                             text = CType(dialog, Infobox).LB_Info.Text
@@ -182,7 +170,7 @@ Public Class Ohnegeraet
 
     <Fact>
     Public Sub Debug_Ansicht_zeigt_das_Protokoll_und_verbreitert_das_Fenster()
-        Dim f = Demo()
+        Dim f = Demo(Ordner)
         f.BT_Debug.PerformClick()
         Assert.True(f.TB_kommunikation.Visible)
         Assert.Equal(830, f.Width)
@@ -195,7 +183,7 @@ Public Class Ohnegeraet
     <Fact>
     Public Sub Port_und_Arbeitsverzeichnis_bleiben_fuer_den_naechsten_Start()
         Using lc As New Geraet
-            Dim f = Demo()
+            Dim f = Demo(Ordner)
             f.CBComPort.SelectedItem = Geraet.Port
             DateiWaehlen(Path.Combine(Ordner, "a.led8"))
             f.BT_PC_save.PerformClick()

@@ -24,16 +24,13 @@ Public Class StartUndDemo
 
     <Fact>
     Public Sub Demo_zeigt_die_Werkstabelle_von_K2()
-        Dim f = Starten()
-        f.CBComPort.SelectedItem = "Demo"
-        f.BT_Port.PerformClick()
+        Dim f = Demo()
         Assert.Equal("Simulation eines angeschlossenen Lichtcomputers", f.Label1.Text)
         Assert.True(f.RB_K2.Checked)
         Dim zeilen = f.Controls.OfType(Of UC_LED8)().Where(Function(z) z.Visible).OrderBy(Function(z) z.Top).ToList()
         Assert.Equal(16, zeilen.Count)
         ' Step 1 of K2 is &H81 in the factory table: lamps 1 and 8 on.
         Assert.Equal("1", zeilen(0).LB_Nr.Text)
-        Assert.Equal({Color.Yellow, Color.DarkGray, Color.DarkGray, Color.DarkGray, Color.DarkGray, Color.DarkGray, Color.DarkGray, Color.Yellow},
-                     {zeilen(0).PB1, zeilen(0).PB2, zeilen(0).PB3, zeilen(0).PB4, zeilen(0).PB5, zeilen(0).PB6, zeilen(0).PB7, zeilen(0).PB8}.Select(Function(p) p.BackColor))
+        Assert.Equal("10000001", Lampen(zeilen(0)))
     End Sub
 End Class
