@@ -253,6 +253,7 @@ Partial Public Class Haupt
                     End Try
                 End While
                 fsNeu.Close()
+                init = False                    ' Kopfzeilen sind gesendet, Änderungen wieder senden
 
                 'Datei ist eingelesen, nun wird alles neu angzeigt
                 UserControlsAnzeigen()

@@ -18,8 +18,8 @@ Public Class Geraetejobs
     End Sub
 
     ''' <summary>Starts the program, opens the stand-in's port and waits for the readout.</summary>
-    Private Function Verbinden(Optional ByVal pcModus As Boolean = True) As Haupt
-        Dim f = Starten()
+    Private Function Verbinden(Optional ByVal pcModus As Boolean = True, Optional ByVal ordner As String = "") As Haupt
+        Dim f = Starten(ordner:=ordner)
         If Lc Is Nothing Then Pause(1000) Else Lc.Bereit()   ' after Haupt_Load's trial opening
         f.CBComPort.SelectedItem = Geraet.Port
         f.BT_Port.PerformClick()
@@ -163,6 +163,19 @@ Public Class Geraetejobs
         Assert.Contains("Timer0  :256", Lc.Befehle())
         Assert.Equal("33 mSekunden", f.CB_Zaehler_max.Items(0))
         Assert.Equal(256, f.Vorteiler)
+    End Sub
+
+    <Fact>
+    Public Sub Nach_einer_Datei_mit_Kopfzeilen_werden_Einstellungen_wieder_gesendet()
+        Dim f = Verbinden(ordner:=Path.GetTempPath())
+        Dim datei = Path.Combine(Path.GetTempPath(), "kopf-" & Guid.NewGuid().ToString("N") & ".led8")
+        File.WriteAllLines(datei, {"Schritte:41", "Intervall:10", "1:7"})
+        DateiWaehlen(datei)
+        f.BT_PC_Lesen.PerformClick()
+        File.Delete(datei)
+        Warten(Function() Lc.Befehle().Contains("K2_sch: 41:"))
+        f.CB_Synchron.Checked = True
+        Warten(Function() Lc.Befehle().Contains("Synchr:  1:"))
     End Sub
 
     <Fact>
