@@ -176,13 +176,14 @@ Partial Public Class Haupt
         'Daten mit Wert:
         If IFDATEN.StartsWith("K:") Then
             ' The line format is K:<channel>:<step>:<value>. Only channels 2, 3 and 4 are stored.
-            ' A step outside the bounds of the array throws inside the Try and is reported.
-            testarray = IFDATEN.Split(CChar(":"))
-            Verbinder = testarray(0)
-            Nummer_verbinder = CInt(Val(testarray(1)))
-            Schritt = CInt(Val(testarray(2)))
-            Wert = CInt(Val(testarray(3)))
+            ' A line with fewer fields, or a step outside the bounds of the array, throws inside
+            ' the Try and is reported.
             Try
+                testarray = IFDATEN.Split(CChar(":"))
+                Verbinder = testarray(0)
+                Nummer_verbinder = CInt(Val(testarray(1)))
+                Schritt = CInt(Val(testarray(2)))
+                Wert = CInt(Val(testarray(3)))
 
                 If Nummer_verbinder = 2 Then K2_wert(Schritt) = Wert
                 If Nummer_verbinder = 3 Then K3_wert(Schritt) = Wert

@@ -19,6 +19,7 @@ Partial Public Class Haupt
 
                 If .ShowDialog() = DialogResult.OK Then
                     ArbeitsVerzeichnis = .SelectedPath
+                    My.Settings.ArbeitsVerzeichnis = ArbeitsVerzeichnis
                     My.Settings.Save()
                 Else
                     MsgBox("Bitte ein Verzeichnis auswählen", MsgBoxStyle.Critical, Title:="Daten Speichern")
@@ -49,7 +50,7 @@ Partial Public Class Haupt
                     Dim Dateiname1 As String = Path.GetFileName(.FileName)
 
                     'Die Datei öffnen
-                    Dim aFile As FileStream = New FileStream(.FileName, FileMode.Create)
+                    Using aFile As FileStream = New FileStream(.FileName, FileMode.Create)
                     ' The stream opened with FileMode.Create replaces any existing file of that
                     ' name.
                     Dim sw As StreamWriter = New StreamWriter(aFile)
@@ -92,6 +93,7 @@ Partial Public Class Haupt
                     'Datei schließen
                     sw.Close()
                     aFile.Close()
+                    End Using
                 End If
             End With
         Catch ex As Exception
@@ -141,7 +143,7 @@ Partial Public Class Haupt
                     Exit Sub
                 End If
 
-                Dim fsNeu As New FileStream(Dateiname, FileMode.Open)
+                Dim fsNeu As New FileStream(Dateiname, FileMode.Open, FileAccess.Read)
                 EinlesenNeu = New StreamReader(fsNeu)
 
                 ' Reading stops at the end of the file or at the first line rejected below. Values
@@ -155,8 +157,7 @@ Partial Public Class Haupt
                     ParameterIndex = zeileninhalt.Split(New Char() {":"c})
 
                     ' A line whose fields are not numbers, including an empty line, makes CInt
-                    ' throw. The empty Catch skips just that line, and reading continues without
-                    ' setting EinlesenFehler.
+                    ' throw. The Catch sets EinlesenFehler, so reading ends there as faulty.
                     Try
                         If ParameterIndex(0) = "Schritte" Or ParameterIndex(0) = "Intervall" Then
                             If ParameterIndex(0) = "Schritte" Then
@@ -171,9 +172,8 @@ Partial Public Class Haupt
                                     If RB_K2.Checked = True Then           ' Max_Schritte auswerten
                                         Max_schritte_k2 = CInt(ParameterIndex(1))
                                         ' The step list starts at 17 steps, so 129 steps selects
-                                        ' index 112. A value outside the list throws, the empty
-                                        ' Catch swallows the exception, and the K2_sch command
-                                        ' below is then not sent.
+                                        ' index 112. A value outside the list throws, the K2_sch
+                                        ' command below is then not sent, and the read is faulty.
                                         CB_Max_Schritte.SelectedIndex = Max_schritte_k2 - 17
                                         seriell_schreiben("K2_sch:" & CStr(Max_schritte_k2).PadLeft(3) & ":   ")
                                     End If
@@ -250,6 +250,7 @@ Partial Public Class Haupt
                             End If
                         End If
                     Catch ex As Exception
+                        EinlesenFehler = True
                     End Try
                 End While
                 fsNeu.Close()

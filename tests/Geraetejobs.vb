@@ -44,6 +44,10 @@ Public Class Geraetejobs
         Assert.False(f.PB_Uebertragung.Visible)
         Assert.Contains("Ausgabe", Lc.Befehle())
         Assert.Empty(Meldungen)
+        ' A table line cut short on the link is reported, as the port's handler hands it on.
+        GetType(Haupt).GetField("IFDATEN", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, "K:2:5")
+        f.Invoke(f.DatenAnzeigen)
+        Assert.Equal({"K:2:5 konnte nicht interpretiert werden!"}, Meldungen)
     End Sub
 
     <Fact>

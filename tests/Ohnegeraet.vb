@@ -121,6 +121,11 @@ Public Class Ohnegeraet
         Assert.Equal("32", f.CB_Max_Schritte.SelectedItem)
         Assert.Equal(5, f.Zaehlerk2_max)
         Assert.Equal("11100000", Lampen(Zeile(f, 1)))
+        Using anderesProgramm = File.OpenRead(Path.Combine(Ordner, "gut.led8"))   ' holds the file open for reading
+            DateiWaehlen(anderesProgramm.Name)
+            f.BT_PC_Lesen.PerformClick()
+        End Using
+        Assert.Equal("Datei gut.led8 erfolgreich eingelesen", Meldungen.Last())
     End Sub
 
     <Fact>
