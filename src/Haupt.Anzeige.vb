@@ -119,14 +119,14 @@ Partial Public Class Haupt
                 ' Lamp n shows bit n-1 of the step value: PB1 is bit 0 (1) and PB8 is bit 7 (128).
                 ' A value of 5 lights PB1 and PB3. CByte throws for non-numeric text or values
                 ' outside 0 to 255, so the value arrays must stay in that range.
-                If (CByte(LED(i).LB_Wert.Text) And CInt(1)) = 1 Then LED(i).PB1.BackColor = Color.Yellow Else LED(i).PB1.BackColor = Color.DarkGray
-                If (CByte(LED(i).LB_Wert.Text) And CInt(2)) = 2 Then LED(i).PB2.BackColor = Color.Yellow Else LED(i).PB2.BackColor = Color.DarkGray
-                If (CByte(LED(i).LB_Wert.Text) And CInt(4)) = 4 Then LED(i).PB3.BackColor = Color.Yellow Else LED(i).PB3.BackColor = Color.DarkGray
-                If (CByte(LED(i).LB_Wert.Text) And CInt(8)) = 8 Then LED(i).PB4.BackColor = Color.Yellow Else LED(i).PB4.BackColor = Color.DarkGray
-                If (CByte(LED(i).LB_Wert.Text) And CInt(16)) = 16 Then LED(i).PB5.BackColor = Color.Yellow Else LED(i).PB5.BackColor = Color.DarkGray
-                If (CByte(LED(i).LB_Wert.Text) And CInt(32)) = 32 Then LED(i).PB6.BackColor = Color.Yellow Else LED(i).PB6.BackColor = Color.DarkGray
-                If (CByte(LED(i).LB_Wert.Text) And CInt(64)) = 64 Then LED(i).PB7.BackColor = Color.Yellow Else LED(i).PB7.BackColor = Color.DarkGray
-                If (CByte(LED(i).LB_Wert.Text) And CInt(128)) = 128 Then LED(i).PB8.BackColor = Color.Yellow Else LED(i).PB8.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 1) = 1 Then LED(i).PB1.BackColor = Color.Yellow Else LED(i).PB1.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 2) = 2 Then LED(i).PB2.BackColor = Color.Yellow Else LED(i).PB2.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 4) = 4 Then LED(i).PB3.BackColor = Color.Yellow Else LED(i).PB3.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 8) = 8 Then LED(i).PB4.BackColor = Color.Yellow Else LED(i).PB4.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 16) = 16 Then LED(i).PB5.BackColor = Color.Yellow Else LED(i).PB5.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 32) = 32 Then LED(i).PB6.BackColor = Color.Yellow Else LED(i).PB6.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 64) = 64 Then LED(i).PB7.BackColor = Color.Yellow Else LED(i).PB7.BackColor = Color.DarkGray
+                If (CByte(LED(i).LB_Wert.Text) And 128) = 128 Then LED(i).PB8.BackColor = Color.Yellow Else LED(i).PB8.BackColor = Color.DarkGray
             Next i
 
         Else
@@ -139,32 +139,32 @@ Partial Public Class Haupt
                 ' In the 24-lamp row, K2 drives PB1 to PB8, K3 drives PB9 to PB16 and K4 drives
                 ' PB17 to PB24, each in the same bit order as the 8-lamp row. A value of 255 on K3
                 ' alone lights PB9 to PB16.
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(1)) = 1 Then LED24(i).PB1.BackColor = Color.Yellow Else LED24(i).PB1.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(2)) = 2 Then LED24(i).PB2.BackColor = Color.Yellow Else LED24(i).PB2.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(4)) = 4 Then LED24(i).PB3.BackColor = Color.Yellow Else LED24(i).PB3.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(8)) = 8 Then LED24(i).PB4.BackColor = Color.Yellow Else LED24(i).PB4.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(16)) = 16 Then LED24(i).PB5.BackColor = Color.Yellow Else LED24(i).PB5.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(32)) = 32 Then LED24(i).PB6.BackColor = Color.Yellow Else LED24(i).PB6.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(64)) = 64 Then LED24(i).PB7.BackColor = Color.Yellow Else LED24(i).PB7.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert1.Text) And CInt(128)) = 128 Then LED24(i).PB8.BackColor = Color.Yellow Else LED24(i).PB8.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 1) = 1 Then LED24(i).PB1.BackColor = Color.Yellow Else LED24(i).PB1.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 2) = 2 Then LED24(i).PB2.BackColor = Color.Yellow Else LED24(i).PB2.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 4) = 4 Then LED24(i).PB3.BackColor = Color.Yellow Else LED24(i).PB3.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 8) = 8 Then LED24(i).PB4.BackColor = Color.Yellow Else LED24(i).PB4.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 16) = 16 Then LED24(i).PB5.BackColor = Color.Yellow Else LED24(i).PB5.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 32) = 32 Then LED24(i).PB6.BackColor = Color.Yellow Else LED24(i).PB6.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 64) = 64 Then LED24(i).PB7.BackColor = Color.Yellow Else LED24(i).PB7.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert1.Text) And 128) = 128 Then LED24(i).PB8.BackColor = Color.Yellow Else LED24(i).PB8.BackColor = Color.DarkGray
 
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(1)) = 1 Then LED24(i).PB9.BackColor = Color.Yellow Else LED24(i).PB9.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(2)) = 2 Then LED24(i).PB10.BackColor = Color.Yellow Else LED24(i).PB10.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(4)) = 4 Then LED24(i).PB11.BackColor = Color.Yellow Else LED24(i).PB11.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(8)) = 8 Then LED24(i).PB12.BackColor = Color.Yellow Else LED24(i).PB12.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(16)) = 16 Then LED24(i).PB13.BackColor = Color.Yellow Else LED24(i).PB13.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(32)) = 32 Then LED24(i).PB14.BackColor = Color.Yellow Else LED24(i).PB14.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(64)) = 64 Then LED24(i).PB15.BackColor = Color.Yellow Else LED24(i).PB15.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert2.Text) And CInt(128)) = 128 Then LED24(i).PB16.BackColor = Color.Yellow Else LED24(i).PB16.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 1) = 1 Then LED24(i).PB9.BackColor = Color.Yellow Else LED24(i).PB9.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 2) = 2 Then LED24(i).PB10.BackColor = Color.Yellow Else LED24(i).PB10.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 4) = 4 Then LED24(i).PB11.BackColor = Color.Yellow Else LED24(i).PB11.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 8) = 8 Then LED24(i).PB12.BackColor = Color.Yellow Else LED24(i).PB12.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 16) = 16 Then LED24(i).PB13.BackColor = Color.Yellow Else LED24(i).PB13.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 32) = 32 Then LED24(i).PB14.BackColor = Color.Yellow Else LED24(i).PB14.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 64) = 64 Then LED24(i).PB15.BackColor = Color.Yellow Else LED24(i).PB15.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert2.Text) And 128) = 128 Then LED24(i).PB16.BackColor = Color.Yellow Else LED24(i).PB16.BackColor = Color.DarkGray
 
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(1)) = 1 Then LED24(i).PB17.BackColor = Color.Yellow Else LED24(i).PB17.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(2)) = 2 Then LED24(i).PB18.BackColor = Color.Yellow Else LED24(i).PB18.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(4)) = 4 Then LED24(i).PB19.BackColor = Color.Yellow Else LED24(i).PB19.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(8)) = 8 Then LED24(i).PB20.BackColor = Color.Yellow Else LED24(i).PB20.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(16)) = 16 Then LED24(i).PB21.BackColor = Color.Yellow Else LED24(i).PB21.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(32)) = 32 Then LED24(i).PB22.BackColor = Color.Yellow Else LED24(i).PB22.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(64)) = 64 Then LED24(i).PB23.BackColor = Color.Yellow Else LED24(i).PB23.BackColor = Color.DarkGray
-                If (CByte(LED24(i).LB_Wert3.Text) And CInt(128)) = 128 Then LED24(i).PB24.BackColor = Color.Yellow Else LED24(i).PB24.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 1) = 1 Then LED24(i).PB17.BackColor = Color.Yellow Else LED24(i).PB17.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 2) = 2 Then LED24(i).PB18.BackColor = Color.Yellow Else LED24(i).PB18.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 4) = 4 Then LED24(i).PB19.BackColor = Color.Yellow Else LED24(i).PB19.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 8) = 8 Then LED24(i).PB20.BackColor = Color.Yellow Else LED24(i).PB20.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 16) = 16 Then LED24(i).PB21.BackColor = Color.Yellow Else LED24(i).PB21.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 32) = 32 Then LED24(i).PB22.BackColor = Color.Yellow Else LED24(i).PB22.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 64) = 64 Then LED24(i).PB23.BackColor = Color.Yellow Else LED24(i).PB23.BackColor = Color.DarkGray
+                If (CByte(LED24(i).LB_Wert3.Text) And 128) = 128 Then LED24(i).PB24.BackColor = Color.Yellow Else LED24(i).PB24.BackColor = Color.DarkGray
 
             Next i
         End If

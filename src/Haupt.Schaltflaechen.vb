@@ -47,7 +47,6 @@ Partial Public Class Haupt
                     ArbeitsVerzeichnis = Path.GetDirectoryName(.FileName) 'Arbeitsverzeichnis neu speichern
                     My.Settings.ArbeitsVerzeichnis = ArbeitsVerzeichnis
                     My.Settings.Save()
-                    Dim Dateiname1 As String = Path.GetFileName(.FileName)
 
                     'Die Datei öffnen
                     Using aFile As FileStream = New FileStream(.FileName, FileMode.Create)
@@ -130,16 +129,16 @@ Partial Public Class Haupt
                 ' synchronous) are accepted. The extension must also match the state of
                 ' CB_Synchron.
                 If Path.GetExtension(Dateiname) <> ".led24" And Path.GetExtension(Dateiname) <> ".led8" Then        ' gültige Datei?
-                    MsgBox("Die angegebene Datei kann nicht verwendet werden", MsgBoxStyle.Critical, Title:=("LED-Datei einlesen: " & Path.GetFileName(Dateiname)))
+                    MsgBox("Die angegebene Datei kann nicht verwendet werden", MsgBoxStyle.Critical, Title:="LED-Datei einlesen: " & Path.GetFileName(Dateiname))
                     Exit Sub
                 End If
                 If CB_Synchron.Checked = False And Path.GetExtension(Dateiname) = ".led24" Then        ' passt Datei zum Modus
-                    MsgBox("Im nicht-synchronen Modus können nur Dateien mit der Endung 'led8' eingelesen werden", MsgBoxStyle.Critical, Title:=("LED-Datei einlesen: " & Path.GetFileName(Dateiname)))
+                    MsgBox("Im nicht-synchronen Modus können nur Dateien mit der Endung 'led8' eingelesen werden", MsgBoxStyle.Critical, Title:="LED-Datei einlesen: " & Path.GetFileName(Dateiname))
                     Exit Sub
                 End If
 
                 If CB_Synchron.Checked = True And Path.GetExtension(Dateiname) = ".led8" Then        ' passt Datei zum Modus
-                    MsgBox("Im synchronen Modus können nur Dateien mit der Endung 'led24' eingelesen werden", MsgBoxStyle.Critical, Title:=("LED-Datei einlesen: " & Path.GetFileName(Dateiname)))
+                    MsgBox("Im synchronen Modus können nur Dateien mit der Endung 'led24' eingelesen werden", MsgBoxStyle.Critical, Title:="LED-Datei einlesen: " & Path.GetFileName(Dateiname))
                     Exit Sub
                 End If
 
@@ -219,13 +218,13 @@ Partial Public Class Haupt
                                         EinlesenFehler = True
                                     Else
                                         If RB_K2.Checked = True Then           ' Wert eintragen 
-                                            K2_wert((CInt(ParameterIndex(0)))) = CInt(ParameterIndex(1))
+                                            K2_wert(CInt(ParameterIndex(0))) = CInt(ParameterIndex(1))
                                         End If
                                         If RB_K3.Checked = True Then           ' Wert eintragen 
-                                            K3_wert((CInt(ParameterIndex(0)))) = CInt(ParameterIndex(1))
+                                            K3_wert(CInt(ParameterIndex(0))) = CInt(ParameterIndex(1))
                                         End If
                                         If RB_K4.Checked = True Then           ' Wert eintragen 
-                                            K4_wert((CInt(ParameterIndex(0)))) = CInt(ParameterIndex(1))
+                                            K4_wert(CInt(ParameterIndex(0))) = CInt(ParameterIndex(1))
                                         End If
                                     End If
 
@@ -237,9 +236,9 @@ Partial Public Class Haupt
                                         MsgBox("Dies ist leider keine gültige Datei für den synchronen Modus!")
                                         EinlesenFehler = True
                                     Else
-                                        K2_wert((CInt(ParameterIndex(0)))) = CInt(ParameterIndex(1))
-                                        K3_wert((CInt(ParameterIndex(0)))) = CInt(ParameterIndex(2))
-                                        K4_wert((CInt(ParameterIndex(0)))) = CInt(ParameterIndex(3))
+                                        K2_wert(CInt(ParameterIndex(0))) = CInt(ParameterIndex(1))
+                                        K3_wert(CInt(ParameterIndex(0))) = CInt(ParameterIndex(2))
+                                        K4_wert(CInt(ParameterIndex(0))) = CInt(ParameterIndex(3))
                                     End If
                                 End If
                             Else
@@ -262,9 +261,9 @@ Partial Public Class Haupt
                 ' Daten_schreiben is set here only after a clean read.
                 If Not demo Then BT_DatenSchreiben.Enabled = True
                 If EinlesenFehler = True Then
-                    MsgBox(("Datei " & Path.GetFileName(Dateiname) & " fehlerhaft eingelesen"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Title:="Datei vom PC lesen")
+                    MsgBox("Datei " & Path.GetFileName(Dateiname) & " fehlerhaft eingelesen", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Title:="Datei vom PC lesen")
                 Else
-                    MsgBox(("Datei " & Path.GetFileName(Dateiname) & " erfolgreich eingelesen"), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, Title:="Datei vom PC lesen")
+                    MsgBox("Datei " & Path.GetFileName(Dateiname) & " erfolgreich eingelesen", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, Title:="Datei vom PC lesen")
                     If Not demo Then
                         Daten_schreiben = True
                         Aktiv_inaktiv()

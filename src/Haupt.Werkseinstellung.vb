@@ -1,8 +1,6 @@
 Partial Public Class Haupt
     Inherits System.Windows.Forms.Form
 
-    'Wird vom Windows Form-Designer benötigt.
-
     ''' <summary>
     ''' Loads the factory step table into steps 1 to 254 of all three channels, overwriting whatever
     ''' was there. Index 0 and any index above 254 are left untouched. The arrays must already be

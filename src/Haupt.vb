@@ -153,7 +153,7 @@ Partial Public Class Haupt
 
         'verfügbare comports einlesen
         CBComPort.Items.Clear()
-        Dim failed As Boolean = False   'True = Verbinden mit zuletzt genutztem Port war erfolgreich, es braucht nicht weiter gesucht zu werden. False = Es muss weiter gesucht werden.
+        Dim gefunden As Boolean = False   'True = Verbinden mit zuletzt genutztem Port war erfolgreich, es braucht nicht weiter gesucht zu werden. False = Es muss weiter gesucht werden.
         Dim ports As String() = IO.Ports.SerialPort.GetPortNames
         ' Sorting fixes the list order whatever order GetPortNames returns.
         Array.Sort(ports)
@@ -173,13 +173,13 @@ Partial Public Class Haupt
                 If comport = ports(x) Then
                     ' The +1 skips the Demo entry at index 0.
                     CBComPort.SelectedIndex = x + 1
-                    failed = True
+                    gefunden = True
                 End If
                 SerialPort1.Close()
             Catch ex As Exception
                 ' Once the stored port has been found, later unavailable ports are skipped without
                 ' a message.
-                If failed = False Then MsgBox(SerialPort1.PortName & " ist zumindest derzeit nicht verfügbar")
+                If gefunden = False Then MsgBox(SerialPort1.PortName & " ist zumindest derzeit nicht verfügbar")
                 ' A port that cannot be opened stays in the list but is not counted. nummer = 0
                 ' then means no port could be opened.
                 nummer = nummer - 1
@@ -187,7 +187,7 @@ Partial Public Class Haupt
         Next x
         ' Falls back to Demo when the stored port is missing or could not be opened.
         If CBComPort.SelectedIndex = -1 Then CBComPort.SelectedIndex = 0
-        If failed = False Then
+        If gefunden = False Then
             If nummer = 0 Then
                 MsgBox("Es konnte kein USB-Adapter ermittelt werden, daher läuft das Programm im Demo-Modus." & vbNewLine & _
                    "Für volle Funktionalität installieren Sie einen USB-Adapter und starten das Programm dann erneut.", MsgBoxStyle.Exclamation, "USB-Adapter nicht installiert")

@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 2: the start of the program and its demo mode.</summary>
+''' <summary>The start of the program and its demo mode.</summary>
 Public Class StartUndDemo
     Inherits Bedienung
 
