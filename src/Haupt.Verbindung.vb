@@ -561,7 +561,7 @@ Partial Public Class Haupt
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         'Zeichenanimation fürs Einlesen...stupid aber ist halt so :-)
-        b = b + 1
+        Bildnummer = Bildnummer + 1
         Zeit = Zeit + 1
         ' After 300 ticks without "Fertig", the readout counts as failed and the form is closed.
         If Zeit > 300 Then
@@ -572,10 +572,10 @@ Partial Public Class Haupt
             MsgBox("Die Datenübertragung vom Lichtcomputer ist abgebrochen!" & vbCrLf & "Bitte alle Verbindungen überprüfen und das Programm neustarten.", MsgBoxStyle.Critical, "Fehler")
             Me.Close()
         End If
-        ' b cycles through 1 to 4, one image per tick. Reaching 5 wraps it back to 1.
-        If b = 5 Then b = 1
+        ' Bildnummer cycles through 1 to 4, one image per tick. Reaching 5 wraps it back to 1.
+        If Bildnummer = 5 Then Bildnummer = 1
 
-        Select Case b
+        Select Case Bildnummer
             Case 1
                 PB_Uebertragung.Image = My.Resources.Uebertragung1
             Case 2

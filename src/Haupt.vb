@@ -54,7 +54,7 @@ Partial Public Class Haupt
     Private Kopie3 As Integer
     Private debugg As Boolean
     Private StartZeit As DateTime
-    Private b As Integer    'Bildzähler der Übertragungsanimation
+    Private Bildnummer As Integer    'Bildzähler der Übertragungsanimation
 
     Private components As System.ComponentModel.IContainer
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
